@@ -222,6 +222,7 @@ Partial Class frmConsolePremium
         '
         'DGVUser
         '
+        Me.DGVUser.AllowUserToAddRows = False
         Me.DGVUser.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DGVUser.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn1, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3})
         Me.DGVUser.Location = New System.Drawing.Point(3, 3)
@@ -275,6 +276,7 @@ Partial Class frmConsolePremium
         '
         'DGVComputer
         '
+        Me.DGVComputer.AllowUserToAddRows = False
         Me.DGVComputer.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DGVComputer.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6})
         Me.DGVComputer.Location = New System.Drawing.Point(3, 3)

@@ -331,6 +331,82 @@ Module DBFunctionR
     End Function
 
     ''' <summary>
+    ''' Sum of Field over the rows that match Where. No matching row gives a total of 0.
+    ''' </summary>
+    Public Function RecordSum(ByRef cn As OleDbConnection, ByRef cmd As OleDbCommand, _
+                                                                ByRef dr As OleDbDataReader, _
+                                                                ByVal DBName As String, _
+                                                                ByVal TableName As String, _
+                                                                ByVal Where As String, _
+                                                                ByRef Total As Long, _
+                                                                ByVal Field As String, _
+                                                                ByVal Sno As String) As Boolean
+
+        Dim S As String
+        Dim Sum As Object
+
+        Try
+            S = "SELECT SUM(" & Field & ") FROM "
+            S = S & TableName
+            If Where <> "" Then
+                S = S & " WHERE " & Where
+            End If
+            cmd = New OleDbCommand(S, cn)
+            Sum = cmd.ExecuteScalar
+            Total = 0
+            If Not IsDBNull(Sum) Then
+                Total = Sum
+            End If
+            Return True
+        Catch ex As Exception
+            Cursor.Current = Cursors.Default()
+            Application.DoEvents()
+            Return False
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' Count of the distinct values of Field over the rows that match Where.
+    ''' </summary>
+    Public Function RecordDistinctCountGet(ByRef cn As OleDbConnection, ByRef cmd As OleDbCommand, _
+                                                                ByRef dr As OleDbDataReader, _
+                                                                ByVal DBName As String, _
+                                                                ByVal TableName As String, _
+                                                                ByVal Where As String, _
+                                                                ByVal Field As String, _
+                                                                ByRef RecordCount As Integer, _
+                                                                ByVal Sno As String) As Boolean
+
+        Return RecordCountGet(cn, cmd, dr, DBName, DistinctTable(TableName, Where, Field), "", RecordCount, Sno)
+
+    End Function
+
+    ''' <summary>
+    ''' The distinct values of Field, one row a call, with RecCnt kept as RecordGet keeps it.
+    ''' </summary>
+    Public Function RecordDistinctGet(ByRef cn As OleDbConnection, _
+                                            ByRef cmd As OleDbCommand, _
+                                            ByRef dr As OleDbDataReader, _
+                                            ByVal DBName As String, _
+                                            ByVal TableName As String, _
+                                            ByVal Where As String, _
+                                            ByVal Field As String, _
+                                            ByRef RecCnt As Integer, _
+                                            ByVal Sno As String) As Boolean
+
+        Return RecordGet(cn, cmd, dr, DBName, DistinctTable(TableName, Where, Field), "", RecCnt, Sno)
+
+    End Function
+
+    Private Function DistinctTable(ByVal TableName As String, ByVal Where As String, ByVal Field As String) As String
+        If Where = "" Then
+            Return "(SELECT DISTINCT " & Field & " FROM " & TableName & ")"
+        End If
+        Return "(SELECT DISTINCT " & Field & " FROM " & TableName & " WHERE " & Where & ")"
+    End Function
+
+    ''' <summary>
     ''' A missing directory is ignored. Read-only flags are cleared first, because a recursive
     ''' delete fails on read-only entries.
     ''' </summary>
