@@ -1,5 +1,3 @@
-Imports epmConsolePremium
-
 ''' <summary>
 ''' The console's start and its four totals tabs, through its own controls and handlers.
 ''' </summary>

@@ -1,5 +1,4 @@
 Imports Mono.Data.Sqlite
-Imports epmConsolePremium
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -110,6 +109,13 @@ Friend Module Fixture
     Friend Sub WhenMsgBox(ByVal Answer As Action(Of Form))
         WhenOpen(Function(f) f.GetType().Name = "MessageBoxForm", Answer)
     End Sub
+
+    ''' <summary>
+    ''' The message of a MsgBox, which Mono's message box keeps to itself.
+    ''' </summary>
+    Friend Function Said(ByVal Box As Form) As String
+        Return CStr(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
+    End Function
 
     Friend Sub Accept(ByVal Dialog As Form)
         Dialog.AcceptButton.PerformClick()
