@@ -1,3 +1,5 @@
+Imports System.Drawing
+
 ''' <summary>
 ''' The dialogs that the console's menus and RegCheck(True) open.
 ''' </summary>
@@ -72,6 +74,7 @@ Public Class DialogTests
                        Console.btnReRead.PerformClick()
                        Dim Pages As Integer = 0
                        AddHandler Console.PrintDocument1.PrintPage, Sub() Pages += 1
+                       Dim Printer As Printing.PrintController = Console.PrintDocument1.PrintController
                        Dim Document As Object = Nothing
                        WhenOpen(Function(f) TypeOf f Is PreView, Sub(f)
                                                                      Document = CType(f, PreView).Document
@@ -80,6 +83,7 @@ Public Class DialogTests
                        Console.印刷プレビューPToolStripMenuItem.PerformClick()
                        Assert.Same(Console.PrintDocument1, Document)
                        Assert.Equal(1, Pages)
+                       Assert.Same(Printer, Console.PrintDocument1.PrintController)
                        Assert.StartsWith("ユーザ別×プリンタ別", DataArea.PrintData)
                    End Sub)
     End Sub
