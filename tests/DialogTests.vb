@@ -1,5 +1,3 @@
-Imports System.Drawing
-
 ''' <summary>
 ''' The dialogs that the console's menus and RegCheck(True) open.
 ''' </summary>

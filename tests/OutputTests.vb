@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 ''' <summary>
 ''' Print, page setup and CSV from the console's file menu, on a calculated tab.
 ''' </summary>
@@ -24,7 +22,7 @@ Public Class OutputTests
     ''' Prints through the print menu and its dialog, counting the pages instead of sending them.
     ''' </summary>
     Private Shared Function PrintedPages(ByVal Console As frmConsolePremium) As Integer
-        Dim Pages As New PreviewPrintController
+        Dim Pages As New Printing.PreviewPrintController
         Console.PrintDocument1.PrintController = Pages
         WhenOpen(Function(f) f.Text = "Print", AddressOf Accept)
         Console.印刷ToolStripMenuItem.PerformClick()

@@ -13,7 +13,7 @@ Public Class TimerTests
     End Function
 
     <Fact>
-    Public Sub PurgesOldRowsAndCompactsOnceInTheSetHour()
+    Public Sub PurgesOldRowsAndCompactsInTheSetHour()
         ' Three hundred rows older than two years, to leave free pages for the compaction to drop,
         ' and two newer ones.
         Dim Log As New List(Of Object())
