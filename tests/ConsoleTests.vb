@@ -38,6 +38,17 @@ Public Class ConsoleTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheWindowSavesThePeriodForTheNextStart()
+        OnUiThread(Sub()
+                       Dim Console As frmConsolePremium = StartConsole()
+                       Console.CB1.SelectedIndex = 5
+                       Console.btnYDwn.PerformClick()
+                       Console.Close()
+                   End Sub)
+        Assert.Equal("5,2023,3,2022,10", String.Join(",", {"DispIndex", "DispToY", "DispToM", "DispFromY", "DispFromM"}.Select(Function(Name) RegAccess.GetReg(SettingKey, Name))))
+    End Sub
+
+    <Fact>
     Public Sub UserPrinterTabTotalsTheGroupsOverThePeriod()
         OnUiThread(Sub()
                        Dim Console As frmConsolePremium = StartConsole()
