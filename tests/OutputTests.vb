@@ -55,7 +55,7 @@ Public Class OutputTests
     End Sub
 
     <Fact>
-    Public Sub CsvAppendsTheQuotedRowsUnderTheirHeader()
+    Public Sub CsvReplacesTheConfirmedFileWithTheQuotedRowsUnderTheirHeader()
         MakeDatabase(ConsoleTests.PrintLog)
         Dim CsvFile As String = Path.Combine(Folder, "result.csv")
         File.WriteAllText(CsvFile, "前の行" & vbCrLf)
@@ -64,14 +64,13 @@ Public Class OutputTests
                        Console.btnReRead.PerformClick()
                        WhenOpen(Function(f) f.Text = "名前を付けて保存", Sub(f)
                                                                       AllControls(f).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = CsvFile
-                                                                      ' The file is there already: the dialog asks before it is chosen.
+                                                                      ' The file is there already: the dialog asks to overwrite it.
                                                                       WhenMsgBox(AddressOf Accept)
                                                                       Accept(f)
                                                                   End Sub)
                        Console.CSV出力VToolStripMenuItem.PerformClick()
                    End Sub)
-        Assert.Equal("前の行" & vbCrLf &
-                     "ユーザ別×プリンタ別" & vbCrLf &
+        Assert.Equal("ユーザ別×プリンタ別" & vbCrLf &
                      "集計期間,2024年,1月,2024年,3月" & vbCrLf &
                      "ユーザ名,プリンタ名,枚数" & vbCrLf &
                      """tanaka(田中)"",""総務"",""8""" & vbCrLf &

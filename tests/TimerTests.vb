@@ -9,6 +9,8 @@ Public Class TimerTests
     Private Shared Function StartTimer() As Process
         Dim Start As New ProcessStartInfo(Path.Combine(ProgramFolder, "epmTimer"), "epmTimer.exe") With {.WorkingDirectory = ProgramFolder, .UseShellExecute = False}
         Start.EnvironmentVariables("MONO_IOMAP") = "all"
+        ' A machine that writes dates day first.
+        Start.EnvironmentVariables("LANG") = "en_GB.UTF-8"
         Return Process.Start(Start)
     End Function
 

@@ -78,6 +78,7 @@ Public Class frmConsolePremium
                 End If
                 Exit Function
             Catch ex As System.Exception
+                DBClose(cn1, "101")
                 System.Threading.Thread.Sleep(1000)
             End Try
         End While
@@ -1196,9 +1197,9 @@ Public Class frmConsolePremium
         Application.DoEvents()
         Try
             Fnum = FreeFile()
-            ' Append mode adds to the end of an existing file instead of replacing it. PrintLine
-            ' adds one more line end after the last row.
-            FileOpen(Fnum, filePath, OpenMode.Append)
+            ' Output mode replaces a file whose overwrite the dialog has confirmed. PrintLine adds
+            ' one more line end after the last row.
+            FileOpen(Fnum, filePath, OpenMode.Output)
             PrintLine(Fnum, DataArea.PrintData)
             FileClose(Fnum)
             Cursor.Current = Cursors.Default
@@ -1570,6 +1571,8 @@ Public Class frmConsolePremium
             ' Reset so the next print or preview starts from the first character.
             PrintedChars = 0
         End If
+        printFont.Dispose()
+        SF.Dispose()
 
 
     End Sub

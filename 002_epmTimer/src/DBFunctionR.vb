@@ -263,7 +263,7 @@ Module DBFunctionR
 
     ''' <summary>
     ''' With an empty Where, the table is emptied and refilled with the single row in Values, and
-    ''' SetValues is ignored. If the insert fails, False is returned with the table already empty.
+    ''' SetValues is ignored. If the insert fails, False is returned with the table as it was.
     ''' </summary>
     Public Function RecordUpdate(ByRef cn As OleDbConnection, _
                                                 ByRef cmd As OleDbCommand, _
@@ -275,18 +275,22 @@ Module DBFunctionR
                                                 ByVal Values As String, _
                                                 ByVal Sno As String) As Boolean
 
+        Dim tr As OleDbTransaction = Nothing
         Try
             If Where = "" Then
-                cmd = New OleDbCommand("DELETE FROM " & TableName, cn)
+                tr = cn.BeginTransaction()
+                cmd = New OleDbCommand("DELETE FROM " & TableName, cn, tr)
                 cmd.ExecuteNonQuery()
-                cmd = New OleDbCommand("INSERT INTO " & TableName & " values(" & Values & ")", cn)
+                cmd = New OleDbCommand("INSERT INTO " & TableName & " values(" & Values & ")", cn, tr)
                 cmd.ExecuteNonQuery()
+                tr.Commit()
             Else
                 cmd = New OleDbCommand("UPDATE " & TableName & " SET " & SetValues & " WHERE " & Where, cn)
                 cmd.ExecuteNonQuery()
             End If
             Return True
         Catch ex As Exception
+            If tr IsNot Nothing Then tr.Rollback()
             Cursor.Current = Cursors.Default()
             Application.DoEvents()
             Return False
@@ -463,6 +467,9 @@ Module DBFunctionR
 
         ' Bytes from Start to the end of the string. For "abcde" with Start 2 this is 4.
         len_dif = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(str) - Start + 1
+        If len_dif <= 0 Then
+            Return ""
+        End If
 
         'stringLengthIsNothing
         If 0 = Length OrElse len_dif < Length Then

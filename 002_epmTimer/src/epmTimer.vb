@@ -78,7 +78,7 @@ Module epmTimer
             dbDateTime = Now.AddYears(-TimerYear)
             ' The cutoff keeps the current time of day. With two years set and a run at 3 o'clock,
             ' rows older than 3 o'clock on the same date two years back match.
-            sql = "dbDateTime < #" & Format(dbDateTime, "") & "#"               'dbDateTime < #yyyy/mm/dd#
+            sql = "dbDateTime < #" & dbDateTime.ToString("yyyy/MM/dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#"               'dbDateTime < #yyyy/mm/dd#
 
             '-----------------------------------------------------------------------------------------------------
             '　データベースのパスを取得

@@ -67,6 +67,10 @@ Namespace System.Data.OleDb
             Db = Jet.OpenFile(ConnectionString)
         End Sub
 
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(Db.BeginTransaction())
+        End Function
+
         ''' <summary>
         ''' Ends the readers left open on this connection, then the connection.
         ''' </summary>
@@ -91,6 +95,11 @@ Namespace System.Data.OleDb
             Command = New SqliteCommand(Jet.SqlText(cmdText), connection.Db)
         End Sub
 
+        Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection, ByVal transaction As OleDbTransaction)
+            Me.New(cmdText, connection)
+            Command.Transaction = transaction.Transaction
+        End Sub
+
         Public Function ExecuteScalar() As Object
             Return Command.ExecuteScalar()
         End Function
@@ -104,6 +113,22 @@ Namespace System.Data.OleDb
             Connection.Readers.Add(Reader)
             Return Reader
         End Function
+    End Class
+
+    Public Class OleDbTransaction
+        Friend ReadOnly Transaction As SqliteTransaction
+
+        Friend Sub New(ByVal Transaction As SqliteTransaction)
+            Me.Transaction = Transaction
+        End Sub
+
+        Public Sub Commit()
+            Transaction.Commit()
+        End Sub
+
+        Public Sub Rollback()
+            Transaction.Rollback()
+        End Sub
     End Class
 
     Public Class OleDbDataReader
