@@ -773,10 +773,10 @@ Public Class frmConsolePremium
         Else
             DSS = "dbDateTime >= #" & (yy1 - 1).ToString & "/" & mm1.ToString & "/1# AND "
             DSS = DSS & "dbDateTime < #"
-            ' For December the end is January 1 of the next year; yy1 - 1 + 1 is that year for the
-            ' earlier-year range.
+            ' For December the end is January 1 of the next year, which is yy1 for the earlier-year
+            ' range.
             If mm1 = 12 Then
-                DSS = DSS & (yy1 - 1 + 1).ToString & "/1/1#"
+                DSS = DSS & yy1.ToString & "/1/1#"
             Else
                 DSS = DSS & (yy1 - 1).ToString & "/" & (mm1 + 1).ToString & "/1#"
             End If
@@ -899,7 +899,7 @@ Public Class frmConsolePremium
                     End
                 End If
 
-                Brgw = "ComputerName = '" & Replace(DataArea.ComputerNameTable(DataArea.ChozenComputerNo).ToString, "'", "''") & "' AND "
+                Brgw = "ComputerName = '" & Replace(DataArea.ComputerNameTable(DataArea.ChozenComputerNo), "'", "''") & "' AND "
                 DateSQLString0 = ""
                 For cntr1 = 1 To 12
                     CalcDateSQL(cntr1, DateSQLString0, True)

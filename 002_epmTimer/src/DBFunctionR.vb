@@ -477,7 +477,7 @@ Module DBFunctionR
         End If
 
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift-JIS")
-        a_byData = CType(Array.CreateInstance(GetType(Byte), Length), Byte())
+        ReDim a_byData(Length - 1)
         Array.Copy(enc.GetBytes(str), Start - 1, a_byData, 0, Length)
         StringByte = enc.GetString(a_byData)
 

@@ -5,7 +5,6 @@ Module RegAccess
     Public Function GetReg(ByRef key As String, ByRef nm As String) As String
         Dim moduleKey As Microsoft.Win32.RegistryKey
         Dim databuf As String
-        Dim TempVal As Object
 
         moduleKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(key, False)
         GetReg = ""
@@ -13,8 +12,7 @@ Module RegAccess
             Exit Function
         End If
 
-        TempVal = moduleKey.GetValue(nm)
-        databuf = CStr(TempVal)
+        databuf = CStr(moduleKey.GetValue(nm))
 
         ' A missing value gives Nothing, which compares equal to an empty string, so the empty
         ' text set above is returned.
