@@ -91,7 +91,6 @@ Public Class frmConsolePremium
     ''' </summary>
     Private Sub frmConsolePremium_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Temp As String
-        Dim ini As New System.Configuration.AppSettingsReader
 
 
         ' GetProcessesByName includes this process, so an upper bound other than 0 means another
@@ -565,7 +564,6 @@ Public Class frmConsolePremium
         Dim StrIn As String
         Dim PGcntr1 As Integer
         Dim cntr0 As Integer
-        Dim Ukazu0 As Integer
 
         If Tab.SelectedIndex = 0 Then
             Cursor.Current = Cursors.WaitCursor
@@ -577,7 +575,6 @@ Public Class frmConsolePremium
                 End
             End If
 
-            Ukazu0 = 0
             ' Resized on each run because the counts may have changed; ReDim also sets every cell
             ' back to 0.
             ReDim DataArea.PrintPaperSumTable(DataArea.UserCount, DataArea.PrinterCount)
@@ -661,7 +658,6 @@ Public Class frmConsolePremium
                 End
             End If
 
-            Ukazu0 = 0
             ReDim DataArea.PrintPaperSumTable(DataArea.ComputerNameCount, DataArea.PrinterCount)
             ReDim DataArea.ParentPrintPaperSumTable(DataArea.ComputerNameCount, DataArea.ParentPrinterCount)
             For cntr1 = 1 To DataArea.ComputerNameCount
@@ -1178,7 +1174,6 @@ Public Class frmConsolePremium
 
         CSVFinalEdit()
 
-        Dim fileName As String
         Dim filePath As String
         Dim Fnum As Integer
         With SFD
@@ -1191,8 +1186,6 @@ Public Class frmConsolePremium
             Exit Sub
         End If
         filePath = SFD.FileName  'ファイルのフルパスを取得する時
-        Dim fi As New System.IO.DirectoryInfo(SFD.FileName)
-        fileName = fi.Name    'ファイル名を取得する時
         Cursor.Current = Cursors.WaitCursor
         Application.DoEvents()
         Try
@@ -1527,7 +1520,6 @@ Public Class frmConsolePremium
         Dim ps As System.Drawing.Printing.PageSettings = PrintDocument1.DefaultPageSettings
         Dim printFont As New Font("ＭＳ ゴシック", 10.5)
         Dim f As Integer
-        Dim l As Integer
         Dim n As Integer
         Dim ph As Integer
         Dim pw As Integer
@@ -1536,7 +1528,7 @@ Public Class frmConsolePremium
         Dim hh As Integer
         Dim area As RectangleF
 
-        '一度に印刷できる行数を計算しておく
+        '印刷できる範囲を計算しておく
         ph = ps.PaperSize.Height - ps.Margins.Top - ps.Margins.Bottom '印刷するエリアの高さ
         pw = ps.PaperSize.Width - ps.Margins.Left - ps.Margins.Right '印刷するエリアの幅
         px = ps.Margins.Left '余白の幅
@@ -1546,8 +1538,6 @@ Public Class frmConsolePremium
         If PrintDocument1.DefaultPageSettings.Landscape Then
             hh = ph : ph = pw : pw = hh
         End If
-
-        l = CInt(ph / printFont.Height) '1ページの行数計算(行)
 
         area = New RectangleF(px, py, pw, ph) '印刷ページ範囲
         Dim SF As New System.Drawing.StringFormat(Drawing.StringFormatFlags.LineLimit)
@@ -1584,8 +1574,7 @@ Public Class frmConsolePremium
     End Sub
 
     Private Sub EpmConsokePremiumのヘルプCToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EpmConsokePremiumのヘルプCToolStripMenuItem.Click
-        Dim ret As Integer
-        ret = WinHelpByStr(Me.Handle.ToInt32, My.Application.Info.DirectoryPath & "\epmConsolePremium.HLP", 11, "")
+        WinHelpByStr(Me.Handle.ToInt32, My.Application.Info.DirectoryPath & "\epmConsolePremium.HLP", 11, "")
     End Sub
 
     ''' <summary>
