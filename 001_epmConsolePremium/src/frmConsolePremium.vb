@@ -789,7 +789,7 @@ Public Class frmConsolePremium
         Dim DateSQLString1 As String
         Dim cntr1 As Integer
         Dim StIn As String
-        Dim Brgw As String
+        Dim KindWhere As String
 
         If Tab.SelectedIndex = 2 Then
             ' Runs before the selection check, so the month labels follow CalcM even when nothing
@@ -811,12 +811,12 @@ Public Class frmConsolePremium
                 End
             End If
 
-            Brgw = "UserID = " & DataArea.UserTable(DataArea.ChozenUserNo).UserID.ToString & " AND "
+            KindWhere = "UserID = " & DataArea.UserTable(DataArea.ChozenUserNo).UserID.ToString & " AND "
 
             DateSQLString0 = ""
             For cntr1 = 1 To 12
                 CalcDateSQL(cntr1, DateSQLString0, True)
-                StIn = Brgw & DateSQLString0
+                StIn = KindWhere & DateSQLString0
 
                 If Not RecordSum(cn1, cmd1, dr1, DBPath, "tblPrintingData", StIn, DataArea.YSumTable(cntr1, 1), "DocumentPages", "23") Then
                     End
@@ -826,7 +826,7 @@ Public Class frmConsolePremium
             DateSQLString1 = ""
             For cntr1 = 1 To 12
                 CalcDateSQL(cntr1, DateSQLString1, False)
-                StIn = Brgw & DateSQLString1
+                StIn = KindWhere & DateSQLString1
 
                 If Not RecordSum(cn1, cmd1, dr1, DBPath, "tblPrintingData", StIn, DataArea.YSumTable(cntr1, 2), "DocumentPages", "23") Then
                     End
@@ -895,11 +895,11 @@ Public Class frmConsolePremium
                     End
                 End If
 
-                Brgw = "ComputerName = '" & Replace(DataArea.ComputerNameTable(DataArea.ChozenComputerNo), "'", "''") & "' AND "
+                KindWhere = "ComputerName = '" & Replace(DataArea.ComputerNameTable(DataArea.ChozenComputerNo), "'", "''") & "' AND "
                 DateSQLString0 = ""
                 For cntr1 = 1 To 12
                     CalcDateSQL(cntr1, DateSQLString0, True)
-                    StIn = Brgw & DateSQLString0
+                    StIn = KindWhere & DateSQLString0
 
                     If Not RecordSum(cn1, cmd1, dr1, DBPath, "tblPrintingData", StIn, DataArea.YSumTable(cntr1, 1), "DocumentPages", "23") Then
                         End
@@ -909,7 +909,7 @@ Public Class frmConsolePremium
                 DateSQLString1 = ""
                 For cntr1 = 1 To 12
                     CalcDateSQL(cntr1, DateSQLString1, False)
-                    StIn = Brgw & DateSQLString1
+                    StIn = KindWhere & DateSQLString1
 
                     If Not RecordSum(cn1, cmd1, dr1, DBPath, "tblPrintingData", StIn, DataArea.YSumTable(cntr1, 2), "DocumentPages", "23") Then
                         End
