@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class TimerTests
 
-    Private Shared ReadOnly ProgramFolder As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "002_epmTimer", "src", "bin", New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory).Parent.Name, "net48"))
+    Private Shared ReadOnly ProgramFolder As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "epmTimer", "bin", New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory).Parent.Name, "net48"))
 
     Private Shared Function StartTimer() As Process
         Dim Start As New ProcessStartInfo(Path.Combine(ProgramFolder, "epmTimer"), "epmTimer.exe") With {.WorkingDirectory = ProgramFolder, .UseShellExecute = False}
